@@ -2,15 +2,22 @@ Imports System.Net.Mail
 
 Module Module1
 
+#If Not WINAPI_STUBS Then
     Public Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer) As Integer
     Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
+#End If
     Public Const GWL_EXSTYLE = (-20)
     Public Const WS_EX_LAYERED = &H80000
     Public Const WS_EX_TRANSPARENT = &H20
 
 
+#If Not WINAPI_STUBS Then
+    ''' <summary>
+    ''' Used together to start dragging the borderless form on a mouse press.
+    ''' </summary>
     Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Boolean
     Public Declare Function ReleaseCapture Lib "user32" () As Boolean
+#End If
     Public Const WM_SYSCOMMAND = &H112
     ''' <summary>
     ''' SC_MOVE + HTCAPTION gives &amp;HF012, which makes the system start a move as though the
