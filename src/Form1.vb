@@ -630,11 +630,8 @@ Public Class Form1
                     Dim IMG = System.Drawing.Image.FromFile(readFile(a)) '检查是否可打开，避免了名为图片的文件可以导入
                 Catch ex As Exception
                     readOneLine += 1
-                    If readOneLine Mod 5 = 0 Then
-                        MsgInvalidFiles &= vbCrLf
-                    Else
-                        MsgInvalidFiles &= Path.GetFileName(readFile(a)) & "，"
-                    End If
+                    MsgInvalidFiles &= Path.GetFileName(readFile(a)) & "，"
+                    If readOneLine Mod 5 = 0 Then MsgInvalidFiles &= vbCrLf
                     readFile(a) = "" '将包含无效图片的地址置空，防止放入无效地址
                     msgNumber += 1
                 End Try
@@ -1451,7 +1448,7 @@ Public Class Form1
             For i = 0 To Numpic - 1
                 flyfrm(i).Opacity = left2 / 100
             Next
-            BSAPI.WriteINI("Transparency", "Pic" & FrmIndex, CStr(left2 / 100), "") '透明度 
+            BSAPI.WriteINI("Transparency", "Pic" & FrmIndex, left2.ToString, "") '透明度 
         End If
         If Me.鼠标穿透ToolStripMenuItem.Checked Then MouseGuo()
     End Sub

@@ -52,6 +52,8 @@ Public MustInherit Class ProgramTest
     Protected Sub New()
         Directory.CreateDirectory(Folder)
         OnUi(Sub()
+                 ' Takes up the quit message that a test's 退出 leaves for the message loop.
+                 Application.DoEvents()
                  For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                      f.Dispose()
                  Next
@@ -65,6 +67,8 @@ Public MustInherit Class ProgramTest
                  Module1.taskbarRight = 0
                  Module1.taskbarBottom = 0
                  BSAPI.AppConfigINI = Path.Combine(Folder, "config.ini")
+                 ' As Form1_Load leaves it after its check of the executable's name: 等比例缩小 always on.
+                 Host.等比例缩小ToolStripMenuItem.Checked = True
              End Sub)
     End Sub
 
