@@ -425,7 +425,7 @@ Public Class Form1
         End Try
         ' A stored track outside 0 to 10 is replaced by a random one.
         If TrackNumber < 0 OrElse TrackNumber > 10 Then
-            TrackNumber = CInt(Rnd() * 11)
+            TrackNumber = Int(Rnd() * 11)
         End If
         flyfrm(N).InitialMe(TrackNumber)
         Dim ftmd As String = BSAPI.ReadINI("Transparency", "Pic" & N, "")

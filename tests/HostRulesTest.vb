@@ -55,6 +55,8 @@ Public Class HostRulesTest
                  BSAPI.WriteINI("Transparency", "Pic1", "10")
                  BSAPI.WriteINI("Stick", "Pic1", "0")
                  BSAPI.WriteINI("Transparency", "Pic2", "80")
+                 Rnd(-1)
+                 Randomize(26)
                  Open(Picture(50, 50), Picture(50, 50))
                  Assert.InRange(Flies()(0).GuiJi, 0, 10)
                  Assert.Equal(1.0, Flies()(0).Opacity)
