@@ -17,6 +17,8 @@ Public Class StartTest
         Dim ini As String = Path.Combine(data, "minifly", "config.ini")
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), "minifly.exe") & """") With {.UseShellExecute = False}
         info.EnvironmentVariables("XDG_DATA_HOME") = data
+        ' Lets the runner's own windows (MouseTest's tip) finish closing, so the search finds the program's tip.
+        OnUi(AddressOf Application.DoEvents)
         Using program As Process = Process.Start(info)
             Try
                 Dim tip As String = Xdotool("search --sync --onlyvisible --name ""^startup""").Split(CChar(vbLf)).First()
