@@ -25,11 +25,16 @@ Public Class BSAPI
     ''' <remarks></remarks>
     Public Shared Function IsNetwork() As Boolean
         If My.Computer.Network.IsAvailable = True Then
-            If My.Computer.Network.Ping("www.baidu.com", 1000) Then
-                Return True
-            Else
+            Try
+                If My.Computer.Network.Ping("www.baidu.com", 1000) Then
+                    Return True
+                Else
+                    Return False
+                End If
+            Catch
+                ' An unknown host or an unreachable network throws instead of answering False.
                 Return False
-            End If
+            End Try
         Else
             Return False
         End If

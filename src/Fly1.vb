@@ -424,10 +424,10 @@ Partial Public Class Fly1
             Else
                 If CC = 0 Then
                     Me.Left = Me.Left + Speed
-                    ' StepAdd counts the pixels moved in this leg. The leg ends when that count is
-                    ' within 10 of the target, or when the window reaches the usable edge.
+                    ' StepAdd counts the pixels moved in this leg. The leg ends when the window is
+                    ' within 10 of the target, or when it reaches the usable edge.
                     StepAdd = StepAdd + Math.Abs(Speed)
-                    If Math.Abs(x2 - StepAdd) < 10 Then
+                    If Math.Abs(x2 - Me.Left) < 10 Then
                         startXz = True
                     End If
                     If Speed > 0 Then
@@ -443,7 +443,7 @@ Partial Public Class Fly1
                     Me.Top = Me.Top + Speed
 
                     StepAdd = StepAdd + Math.Abs(Speed)
-                    If Math.Abs(y2 - StepAdd) < 10 Then
+                    If Math.Abs(y2 - Me.Top) < 10 Then
                         startXz = True
                     End If
                     If Speed > 0 Then
@@ -500,8 +500,7 @@ Partial Public Class Fly1
     Private Sub label1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove, MyBase.MouseMove
         'MouseMove事件
         If MouseCantMove = False Then
-            ' Dragging is disabled in pattern 10 because its legs track their own travelled
-            ' distance.
+            ' Dragging is disabled in pattern 10 because its legs run to targets on its own grid.
             If GuiJi <> 10 Then
                 If blnDragging = True Then
                     Me.Location = Me.PointToScreen(e.Location) - OriginalLocation

@@ -281,6 +281,7 @@ Public Class Form1
                         End If
                         If Me.PictureBox1.Width < minw OrElse Me.PictureBox1.Height < minh Then
                             SmallerErro.Append(Path.GetFileName(OkFile(i)) & "," & vbCrLf)
+                            cache.Dispose()
                             Continue For
                         End If
                         Dim SaveImage As New Bitmap(Me.PictureBox1.Width, Me.PictureBox1.Height)
@@ -300,6 +301,8 @@ Public Class Form1
                         If Numpic >= PicNUM Then Exit For
                     End If
                 End If
+                ' A rejected picture, or the full-size source of a scaled one, is not kept.
+                cache.Dispose()
             End If
         Next
         If Std.Length > 0 Then
@@ -330,8 +333,8 @@ Public Class Form1
             .PicNo = n
             .FlyStart = True
             .Text = DateTime.Now.ToLocalTime & ":" & n
-            .Label1.Width = flyfrm(FrmIndex).Width
-            .Label1.Height = flyfrm(FrmIndex).Height
+            .Label1.Width = flyfrm(FrmIndex).Label1.Width
+            .Label1.Height = flyfrm(FrmIndex).Label1.Height
             .Label1.Image = flyfrm(FrmIndex).Label1.Image
             .Label1.Location = New Point(0, 0)
             .Show()
@@ -542,7 +545,7 @@ Public Class Form1
     Private Sub FromCenterToLeftRight(ByRef Frm As Form)
 
         Dim Taskbar As String = BSAPI.GetTaskbarDirection(GD)
-        Frm.Location = New Point(Screen.PrimaryScreen.Bounds.Width - Frm.Width - 5, Screen.PrimaryScreen.Bounds.Height - GD - MsgForm.Height) '设窗体的初始位置为右下角 
+        If Taskbar <> "上" Then Frm.Location = New Point(Screen.PrimaryScreen.Bounds.Width - Frm.Width - 5, Screen.PrimaryScreen.Bounds.Height - GD - MsgForm.Height) '设窗体的初始位置为右下角 
         Frm.Show()
         For n As Integer = 1 To CInt(Frm.Width / 2)
             Using gp As New System.Drawing.Drawing2D.GraphicsPath
@@ -628,6 +631,7 @@ Public Class Form1
                     ' A file with an image extension that GDI+ cannot load is dropped here and
                     ' listed in the message.
                     Dim IMG = System.Drawing.Image.FromFile(readFile(a)) '检查是否可打开，避免了名为图片的文件可以导入
+                    IMG.Dispose()
                 Catch ex As Exception
                     readOneLine += 1
                     MsgInvalidFiles &= Path.GetFileName(readFile(a)) & "，"

@@ -26,9 +26,9 @@ Module Module1
     Public Const SC_MOVE = &HF010&
     Public Const HTCAPTION = 2
     ''' <summary>
-    ''' Returns False when the recipient list is empty or when Send throws; a failed send raises
-    ''' nothing to the caller. AttachFile maps each attachment's display name (key) to the value
-    ''' given to the Attachment constructor.
+    ''' Returns False when the recipient list is empty, when an attachment cannot be opened or when
+    ''' Send throws; a failed send raises nothing to the caller. AttachFile maps each attachment's
+    ''' display name (key) to the value given to the Attachment constructor.
     ''' </summary>
     Public Function SendMail(ByVal ReceiveAddressList As List(Of String), ByVal Subject As String, ByVal Content As String, Optional ByVal AttachFile As Hashtable = Nothing) As Boolean
         Dim client As New SmtpClient("smtp.qq.com")
@@ -49,16 +49,16 @@ Module Module1
         Next
         mm.Subject = Subject
         mm.Body = Content
-        If AttachFile IsNot Nothing Then
-            If AttachFile.Count <> 0 Then
-                For Each file As String In AttachFile.Keys
-                    Dim data As Attachment = New Attachment(AttachFile(file))
-                    data.Name = file
-                    mm.Attachments.Add(data)
-                Next
-            End If
-        End If
         Try
+            If AttachFile IsNot Nothing Then
+                If AttachFile.Count <> 0 Then
+                    For Each file As String In AttachFile.Keys
+                        Dim data As Attachment = New Attachment(AttachFile(file))
+                        data.Name = file
+                        mm.Attachments.Add(data)
+                    Next
+                End If
+            End If
             client.Send(mm)
             Return True
         Catch
@@ -93,7 +93,7 @@ Module Module1
     ''' <returns>无</returns>
     Public Sub WaitingSeconds(ByVal seconds As Integer)
         Dim s As Date = Now '获取现在的时间
-        Do While (Now.Subtract(s).Seconds < seconds)     '轮循，进行秒数判断
+        Do While (Now.Subtract(s).TotalSeconds < seconds)     '轮循，进行秒数判断
             Application.DoEvents() '交出线程控制权，而不是一直在下面循环
         Loop
     End Sub

@@ -162,6 +162,7 @@ Public Class TipForm
                     mygraphctx.DrawLine(mypen, k, 0, k + 1, 0)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
+                mypen.Dispose()
             Loop
         End With
     End Sub

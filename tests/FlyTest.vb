@@ -139,6 +139,31 @@ Public Class FlyTest
     End Sub
 
     <Fact>
+    Public Sub MatrixLegsStopAtTheirTargetsWhereverTheyStart()
+        OnUi(Sub()
+                 Dim fly As Fly1 = Window(10, 0, 0, 1)
+                 ' A grid of 2 x 2 cells has one inner line each way, so the targets are Top 50 and Left 100.
+                 Module1.ScreenWidth = 200
+                 Module1.ScreenHeight = 100
+                 fly.InitialMe(10)
+                 Module1.ScreenWidth = 800
+                 Module1.ScreenHeight = 600
+                 fly.Location = New Point(480, 300)
+                 Dim ticks As Integer = 0
+                 Do
+                     fly.Timer1_Tick()
+                     ticks += 1
+                 Loop Until fly.Left <> 480 OrElse ticks > 2000
+                 Assert.Equal(59, fly.Top)
+                 Do
+                     fly.Timer1_Tick()
+                     ticks += 1
+                 Loop Until fly.Top <> 59 OrElse ticks > 2000
+                 Assert.Equal(109, fly.Left)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MixedTrackWrapsThenReentersAndAvoidsTheSameEdge()
         OnUi(Sub()
                  Dim fly As Fly1 = Window(6, 798, 10)
