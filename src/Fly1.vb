@@ -40,7 +40,6 @@ Partial Public Class Fly1
     Public MouseCantMove As Boolean
 
     Dim KK As Integer
-    Dim StepAdd As Integer
     Dim RRR As Integer
     Public PicNo As Integer    '当前为第几个窗体
     Public FlyStart As Boolean
@@ -390,7 +389,6 @@ Partial Public Class Fly1
 
         If GuiJi = 10 Then
             If startXz Then
-                StepAdd = 0
                 If CC = 0 Then
                     CC = 1
                 Else
@@ -424,9 +422,8 @@ Partial Public Class Fly1
             Else
                 If CC = 0 Then
                     Me.Left = Me.Left + Speed
-                    ' StepAdd counts the pixels moved in this leg. The leg ends when the window is
-                    ' within 10 of the target, or when it reaches the usable edge.
-                    StepAdd = StepAdd + Math.Abs(Speed)
+                    ' The leg ends when the window is within 10 of the target, or when it reaches
+                    ' the usable edge.
                     If Math.Abs(x2 - Me.Left) < 10 Then
                         startXz = True
                     End If
@@ -442,7 +439,6 @@ Partial Public Class Fly1
                 Else
                     Me.Top = Me.Top + Speed
 
-                    StepAdd = StepAdd + Math.Abs(Speed)
                     If Math.Abs(y2 - Me.Top) < 10 Then
                         startXz = True
                     End If
