@@ -40,10 +40,6 @@ Public Class Form1
     ''' the distance to stop short of the screen edge.
     ''' </summary>
     Private GD As Integer
-    ''' <summary>
-    ''' PicCheck compares the result as an Integer against 2 and 3. Those are GIF87 and GIF89 by
-    ''' their position here, so the members must not be reordered.
-    ''' </summary>
     Enum ImageForm
         BMP
         JPEG
@@ -249,7 +245,7 @@ Public Class Form1
             ' GIFs keep the original Image so all their frames survive, because a new Bitmap
             ' copies only the current frame. Other formats are copied and the source disposed,
             ' which releases the file that Image.FromFile holds open.
-            If ImgType <> 2 AndAlso ImgType <> 3 Then
+            If ImgType <> ImageForm.GIF87 AndAlso ImgType <> ImageForm.GIF89 Then
                 cache = New System.Drawing.Bitmap(image)
                 image.Dispose()
             Else
@@ -1400,20 +1396,20 @@ Public Class Form1
 
     ''' <summary>
     ''' The checked branch ORs the two flags into the current extended style. The unchecked branch
-    ''' replaces the style with &amp;H80000 alone, which drops the 32 flag and any other extended
-    ''' bits.
+    ''' replaces the style with WS_EX_LAYERED alone, which drops WS_EX_TRANSPARENT and any other
+    ''' extended bits.
     ''' </summary>
     Private Sub MouseGuo()
         Dim znx As Integer
         If Me.鼠标穿透ToolStripMenuItem.Checked Then
             ChuangTou = True
             For fnz As Integer = 0 To Numpic - 1
-                SetWindowLong(CInt(flyfrm(fnz).Handle), -20, GetWindowLong(CInt(flyfrm(fnz).Handle), -20) Or &H80000 Or 32)
+                SetWindowLong(CInt(flyfrm(fnz).Handle), GWL_EXSTYLE, GetWindowLong(CInt(flyfrm(fnz).Handle), GWL_EXSTYLE) Or WS_EX_LAYERED Or WS_EX_TRANSPARENT)
             Next
         Else
             ChuangTou = False
             For fnz As Integer = 0 To Numpic - 1
-                SetWindowLong(CInt(flyfrm(fnz).Handle), -20, &H80000)
+                SetWindowLong(CInt(flyfrm(fnz).Handle), GWL_EXSTYLE, WS_EX_LAYERED)
             Next
         End If
     End Sub

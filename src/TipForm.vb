@@ -169,13 +169,13 @@ Public Class TipForm
 
     Private Sub Label1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseDown
         ReleaseCapture()
-        ' WM_SYSCOMMAND with this code starts a caption drag of the borderless form.
-        SendMessage(Me.Handle, &H112, &HF012, 0)
+        ' Starts a caption drag of the borderless form.
+        SendMessage(Me.Handle, WM_SYSCOMMAND, SC_MOVE + HTCAPTION, 0)
     End Sub
 
     Private Sub TipForm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         ReleaseCapture()
-        SendMessage(Me.Handle, &H112, &HF012, 0)
+        SendMessage(Me.Handle, WM_SYSCOMMAND, SC_MOVE + HTCAPTION, 0)
     End Sub
 
     Private Sub TipForm_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd

@@ -86,7 +86,7 @@ Public Class aboutFrm
             ' hit-test starts the system move loop, so the borderless window drags from these
             ' labels or its background. Label5 is left out so that its click still closes.
             ReleaseCapture()
-            SendMessage(Me.Handle, &H112I, &HF012I, 0)
+            SendMessage(Me.Handle, WM_SYSCOMMAND, SC_MOVE + HTCAPTION, 0)
         End If
     End Sub
 
