@@ -206,7 +206,6 @@ Public Class BSAPI
     ''' <remarks></remarks>
     Public Shared Function EncryptDes(ByVal SourceStr As String, ByVal myKey As String, ByVal myIV As String) As String
         Dim des As New DESCryptoServiceProvider                               '实例DES加密服务提供类
-        Dim inputByteArray As Byte() = Encoding.Default.GetBytes(SourceStr)  '将输入字符串转换为字节数组
         des.Key = System.Text.Encoding.UTF8.GetBytes(myKey)                       '建立加密密钥
         des.IV = System.Text.Encoding.UTF8.GetBytes(myIV)                         '建立加密向量
         Dim ms As New System.IO.MemoryStream()                               '实例内存流
@@ -247,29 +246,22 @@ Public Class BSAPI
         Dim taskbar As String = ""
         Dim taskbarLeft As Integer = Screen.PrimaryScreen.WorkingArea.Left
         Dim taskbarTop As Integer = Screen.PrimaryScreen.WorkingArea.Top
-        Dim taskbarRight As Integer = Screen.PrimaryScreen.WorkingArea.Right
-        Dim taskbarBottom As Integer = Screen.PrimaryScreen.WorkingArea.Bottom
-        Dim gaodu As Integer
         If taskbarLeft > 0 Then
-            gaodu = taskbarLeft
             getGaodu = taskbarLeft
             taskbar = "左"
         End If
         If taskbarTop > 0 Then
-            gaodu = taskbarTop
             getGaodu = taskbarTop
             taskbar = "上"
         End If
         If taskbarLeft = 0 Then
             If Screen.PrimaryScreen.WorkingArea.Right < Screen.PrimaryScreen.Bounds.Width Then
-                gaodu = Screen.PrimaryScreen.Bounds.Width - Screen.PrimaryScreen.WorkingArea.Right
                 getGaodu = Screen.PrimaryScreen.Bounds.Width - Screen.PrimaryScreen.WorkingArea.Right
                 taskbar = "右"
             End If
         End If
         If taskbarTop = 0 Then
             If Screen.PrimaryScreen.WorkingArea.Bottom < Screen.PrimaryScreen.Bounds.Height Then
-                gaodu = Screen.PrimaryScreen.Bounds.Height - Screen.PrimaryScreen.WorkingArea.Bottom
                 getGaodu = Screen.PrimaryScreen.Bounds.Height - Screen.PrimaryScreen.WorkingArea.Bottom
                 taskbar = "下"
             End If
@@ -281,8 +273,6 @@ Public Class BSAPI
         Dim TaskBarHeight As Integer
         Dim taskbarLeft As Integer = Screen.PrimaryScreen.WorkingArea.Left
         Dim taskbarTop As Integer = Screen.PrimaryScreen.WorkingArea.Top
-        Dim taskbarRight As Integer = Screen.PrimaryScreen.WorkingArea.Right
-        Dim taskbarBottom As Integer = Screen.PrimaryScreen.WorkingArea.Bottom
         If taskbarLeft > 0 Then
             TaskBarHeight = taskbarLeft
             Module1.taskbarLeft = taskbarLeft

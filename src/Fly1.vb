@@ -40,7 +40,6 @@ Partial Public Class Fly1
     Public MouseCantMove As Boolean
 
     Dim KK As Integer
-    Dim RRR As Integer
     Public PicNo As Integer    '当前为第几个窗体
     Public FlyStart As Boolean
     Public picwidth As Integer
@@ -128,7 +127,7 @@ Partial Public Class Fly1
                 SSS = -1
                 Exit Sub
             End If
-            If Me.Left < taskbarLeft - 0 Then
+            If Me.Left < taskbarLeft Then
                 SSS = 1
                 Exit Sub
             End If
@@ -153,7 +152,7 @@ Partial Public Class Fly1
                 SSS = -1
                 Exit Sub
             End If
-            If Me.Top < taskbarTop - 0 Then
+            If Me.Top < taskbarTop Then
                 SSS = 1
                 Exit Sub
             End If
@@ -201,13 +200,13 @@ Partial Public Class Fly1
                     End If
                 Case 6
                     Me.Left = Me.Left - Speed
-                    If Me.Left < (-1 * Me.Width) Then
+                    If Me.Left < -Me.Width Then
                         Me.Left = ScreenWidth
                         UpDownMix = 10
                     End If
                 Case 7
                     Me.Top = Me.Top - Speed
-                    If Me.Top < (-1 * Me.Height) Then
+                    If Me.Top < -Me.Height Then
                         Me.Top = ScreenHeight
                         UpDownMix = 11
                     End If
@@ -275,12 +274,12 @@ Partial Public Class Fly1
                     End If
                 Case 3
                     Me.Left = Me.Left - Speed
-                    If Me.Left < taskbarLeft - 0 Then
+                    If Me.Left < taskbarLeft Then
                         direction = 4
                     End If
                 Case 4
                     Me.Top = Me.Top - Speed
-                    If Me.Top < taskbarTop - 0 Then
+                    If Me.Top < taskbarTop Then
                         direction = 1
                     End If
             End Select
@@ -290,7 +289,7 @@ Partial Public Class Fly1
             Select Case direction
                 Case 5
                     Me.Left = Me.Left - Speed
-                    If Me.Left < taskbarLeft - 0 Then
+                    If Me.Left < taskbarLeft Then
                         direction = 6
                     End If
                 Case 6
@@ -305,7 +304,7 @@ Partial Public Class Fly1
                     End If
                 Case 8
                     Me.Top = Me.Top - Speed
-                    If Me.Top < taskbarTop - 0 Then
+                    If Me.Top < taskbarTop Then
                         direction = 5
                     End If
             End Select
@@ -329,10 +328,10 @@ Partial Public Class Fly1
 
                     ' The side check comes first, so a corner flips only one axis per tick. The
                     ' other axis flips on the next tick.
-                    If Me.Left <= taskbarLeft - 0 Then
+                    If Me.Left <= taskbarLeft Then
                         motion = 2
                         Call changeSpeed()
-                    ElseIf Me.Top <= taskbarTop - 0 Then
+                    ElseIf Me.Top <= taskbarTop Then
                         motion = 4
                         Call changeSpeed()
                     End If
@@ -348,7 +347,7 @@ Partial Public Class Fly1
                     If Me.Left >= ScreenWidth - Me.Width - taskbarRight Then
                         motion = 1
                         Call changeSpeed()
-                    ElseIf Me.Top <= taskbarTop - 0 Then
+                    ElseIf Me.Top <= taskbarTop Then
                         motion = 3
                         Call changeSpeed()
                     End If
@@ -377,7 +376,7 @@ Partial Public Class Fly1
                         If SpdY > 1 Then SpdY -= 1
                     End If
 
-                    If Me.Left <= taskbarLeft - 0 Then
+                    If Me.Left <= taskbarLeft Then
                         motion = 3
                         Call changeSpeed()
                     ElseIf Me.Top >= ScreenHeight - Me.Height - taskbarBottom Then
@@ -406,7 +405,7 @@ Partial Public Class Fly1
                     If x2 > Me.Left Then
                         Speed = Math.Abs(Speed)
                     Else
-                        Speed = -1 * Math.Abs(Speed)
+                        Speed = -Math.Abs(Speed)
                     End If
                 Else
                     Dim r As New Random(Now.Millisecond)
@@ -415,7 +414,7 @@ Partial Public Class Fly1
                     If y2 > Me.Top Then
                         Speed = Math.Abs(Speed)
                     Else
-                        Speed = -1 * Math.Abs(Speed)
+                        Speed = -Math.Abs(Speed)
                     End If
                 End If
                 startXz = False
@@ -432,7 +431,7 @@ Partial Public Class Fly1
                             startXz = True
                         End If
                     ElseIf Speed < 0 Then
-                        If Me.Left < taskbarLeft - 0 Then
+                        If Me.Left < taskbarLeft Then
                             startXz = True
                         End If
                     End If
@@ -447,7 +446,7 @@ Partial Public Class Fly1
                             startXz = True
                         End If
                     ElseIf Speed < 0 Then
-                        If Me.Top < taskbarTop - 0 Then
+                        If Me.Top < taskbarTop Then
                             startXz = True
                         End If
                     End If

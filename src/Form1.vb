@@ -228,7 +228,7 @@ Public Class Form1
         Dim cnt As Integer
         Dim Std As System.Text.StringBuilder = New System.Text.StringBuilder '窄图片
         Dim w, h As Integer
-        Dim huanbizhi, huanbi1, huanbi2 As Single
+        Dim huanbi1, huanbi2 As Single
         Dim i As Integer
         Dim minw As Integer = 40
         Dim maxw As Integer = 300
@@ -745,8 +745,6 @@ Public Class Form1
         ' Runs the Task Manager check before the window count is used.
         If Numpic > 0 Then isNormalRun()
         If Numpic < PicNUM Then '限制软件只能同时载入不超过10张图片
-            Dim kbcResult As Boolean  '检查文件是否有效
-            Dim oldPic As Integer = Numpic
             ' Disables the tray menu during the dialog and the checks; both exits below reset it.
             DialogModel = True
             Dim fileListFromOpenFile As List(Of String) = PicFiles() '获取打开文件对话框产生的文件地址                
@@ -1204,7 +1202,7 @@ Public Class Form1
         Dim Tb As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         Dim G_Number As Integer
         If Tb.Checked Then Exit Sub
-        Dim Str_c As String = Tb.Text.ToString
+        Dim Str_c As String = Tb.Text
         Select Case Str_c
             Case "向右"
                 G_Number = 0
@@ -1400,7 +1398,6 @@ Public Class Form1
     ''' extended bits.
     ''' </summary>
     Private Sub MouseGuo()
-        Dim znx As Integer
         If Me.鼠标穿透ToolStripMenuItem.Checked Then
             ChuangTou = True
             For fnz As Integer = 0 To Numpic - 1
@@ -1466,7 +1463,7 @@ Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles FTMenuItem.Click
-        FTBS = IIf(FTMenuItem.Checked, True, False)
+        FTBS = FTMenuItem.Checked
         BSAPI.WriteINI("Settings", "FTSpeed", IIf(FTBS, "1", "0"), "")
     End Sub
     ''' <summary>

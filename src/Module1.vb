@@ -209,7 +209,7 @@ Module Module1
 
         For i As Integer = 0 To numarray.Length - 1
             num = numarray(i)
-            j = (ran.[Next](numarray.Length))
+            j = ran.Next(numarray.Length)
             numarray(i) = numarray(j)
             numarray(j) = num
         Next

@@ -17,7 +17,7 @@ Public Class MsgForm
         ' With the 20 ms interval set in CloseFrm, the fade takes roughly 25 ticks, about half a
         ' second.
         N = N - 0.04
-        Me.Opacity = CDbl(N)
+        Me.Opacity = N
 
         ' The timer stops before Close and Dispose, so no further tick reaches a disposed form.
         If N <= 0.0F Then

@@ -103,7 +103,6 @@ Public Class TipForm
                 ElseIf c = 2 Then
                     mypen = New System.Drawing.Pen(Color.Blue, 5)
                 End If
-                If k = 0 Then k = 0
                 ' Grows the segment from the top-left corner to full length.
                 For i = k To II
                     mygraphctx.DrawLine(mypen, 0, 0, i, 0)
