@@ -13,7 +13,7 @@ Partial Public Class Fly1
     ''' <summary>
     ''' Sign of the step (+1 or -1) for the bouncing patterns 2 and 5.
     ''' </summary>
-    Public SSS As Integer = 1
+    Public StepSign As Integer = 1
 
     Public SpdX As Integer
     Public SpdY As Integer
@@ -22,24 +22,23 @@ Partial Public Class Fly1
     Public TouMD As Integer
 
     ''' <summary>
-    ''' Counts of whole window-sized cells across (XX) and down (YY) the usable area, for GuiJi 10.
+    ''' Counts of whole window-sized cells across and down the usable area, for GuiJi 10.
     ''' </summary>
-    Private XX As Integer
-    Private YY As Integer
+    Private CellsAcross As Integer
+    Private CellsDown As Integer
     ''' <summary>
-    ''' Alternates between 0 (horizontal leg) and 1 (vertical leg) in pattern 10. The parameter of
-    ''' InitialMe shadows this field, so InitialMe never sets it. The first toggle therefore starts
-    ''' pattern 10 on a vertical leg.
+    ''' Alternates between 0 (horizontal leg) and 1 (vertical leg) in pattern 10. InitialMe leaves
+    ''' it as it is, so from its starting 0 the first toggle starts pattern 10 on a vertical leg.
     ''' </summary>
-    Private CC As Integer
-    Private startXz As Boolean
+    Private Leg As Integer
+    Private NewLeg As Boolean
 
     Private x2 As Integer
     Private y2 As Integer
 
     Public MouseCantMove As Boolean
 
-    Dim KK As Integer
+    Dim TargetCell As Integer
     Public PicNo As Integer    '当前为第几个窗体
     Public FlyStart As Boolean
     Public picwidth As Integer
@@ -49,9 +48,9 @@ Partial Public Class Fly1
     ''' Sets up the state for the chosen pattern. The window keeps its current position except under
     ''' pattern 10.
     ''' </summary>
-    Public Sub InitialMe(ByVal CC As Integer)
+    Public Sub InitialMe(ByVal track As Integer)
 
-        GuiJi = CC
+        GuiJi = track
 
         ' Pattern 10 stores direction in the sign of Speed. Every other pattern needs it positive,
         ' or it would run backwards after leaving pattern 10.
@@ -60,22 +59,22 @@ Partial Public Class Fly1
         End If
         Randomize()
 
-        If CC = 6 Then
+        If track = 6 Then
             ' Int(Rnd() * 4 + 1) gives 1 to 4, so the window starts with an on-screen move.
             UpDownMix = Int(Rnd() * 4 + 1)
         End If
 
-        If CC = 7 Then
+        If track = 7 Then
             direction = 1
         End If
 
-        If CC = 8 Then
+        If track = 8 Then
             direction = 5
         End If
 
         If GuiJi = 0 OrElse GuiJi = 1 OrElse GuiJi = 2 OrElse _
                             GuiJi = 3 OrElse GuiJi = 4 OrElse GuiJi = 5 Then
-            SSS = 1
+            StepSign = 1
         End If
 
         If GuiJi = 9 Then
@@ -91,11 +90,11 @@ Partial Public Class Fly1
             Dim taskbarH As Integer
             If Form1.taskbarMenuItem.Checked Then Call GetTaskBar_W_H(taskbarW, taskbarH)
             ' Integer division keeps only whole cells. For example, (1920 - 0) \ 40 = 48.
-            XX = (ScreenWidth - taskbarW) \ Me.Width
-            YY = (ScreenHeight - taskbarH) \ Me.Height
+            CellsAcross = (ScreenWidth - taskbarW) \ Me.Width
+            CellsDown = (ScreenHeight - taskbarH) \ Me.Height
             Me.Left = 0
             Me.Top = 0
-            startXz = True
+            NewLeg = True
         End If
     End Sub
 
@@ -122,13 +121,13 @@ Partial Public Class Fly1
             Exit Sub
         End If
         If GuiJi = 2 Then
-            Me.Left = Me.Left + SSS * Speed
+            Me.Left = Me.Left + StepSign * Speed
             If Me.Left > ScreenWidth - Me.Width - taskbarRight Then
-                SSS = -1
+                StepSign = -1
                 Exit Sub
             End If
             If Me.Left < taskbarLeft Then
-                SSS = 1
+                StepSign = 1
                 Exit Sub
             End If
         End If
@@ -147,13 +146,13 @@ Partial Public Class Fly1
             Exit Sub
         End If
         If GuiJi = 5 Then
-            Me.Top = Me.Top + SSS * Speed
+            Me.Top = Me.Top + StepSign * Speed
             If Me.Top > ScreenHeight - Me.Height - taskbarBottom Then
-                SSS = -1
+                StepSign = -1
                 Exit Sub
             End If
             If Me.Top < taskbarTop Then
-                SSS = 1
+                StepSign = 1
                 Exit Sub
             End If
         End If
@@ -387,21 +386,22 @@ Partial Public Class Fly1
         End If
 
         If GuiJi = 10 Then
-            If startXz Then
-                If CC = 0 Then
-                    CC = 1
+            If NewLeg Then
+                If Leg = 0 Then
+                    Leg = 1
                 Else
-                    CC = 0
+                    Leg = 0
                 End If
-                If CC = 0 Then
+                If Leg = 0 Then
                     ' Random objects seeded with Now.Millisecond give the same sequence when
                     ' created in the same millisecond.
                     Dim r As New Random(Now.Millisecond)
-                    ' Random.Next(1, XX) returns 1 to XX - 1, so the target is an inner grid line.
-                    ' Next(1, 1) returns 1, and an XX below 1 throws ArgumentOutOfRangeException.
-                    KK = r.Next(1, XX)
-                    ' For example, with KK = 12 and Width = 40, x2 = 480.
-                    x2 = KK * Me.Width
+                    ' Random.Next(1, CellsAcross) returns 1 to CellsAcross - 1, so the target is an
+                    ' inner grid line. Next(1, 1) returns 1, and a CellsAcross below 1 throws
+                    ' ArgumentOutOfRangeException.
+                    TargetCell = r.Next(1, CellsAcross)
+                    ' For example, with TargetCell = 12 and Width = 40, x2 = 480.
+                    x2 = TargetCell * Me.Width
                     If x2 > Me.Left Then
                         Speed = Math.Abs(Speed)
                     Else
@@ -409,45 +409,45 @@ Partial Public Class Fly1
                     End If
                 Else
                     Dim r As New Random(Now.Millisecond)
-                    KK = r.Next(1, YY)
-                    y2 = KK * Me.Height
+                    TargetCell = r.Next(1, CellsDown)
+                    y2 = TargetCell * Me.Height
                     If y2 > Me.Top Then
                         Speed = Math.Abs(Speed)
                     Else
                         Speed = -Math.Abs(Speed)
                     End If
                 End If
-                startXz = False
+                NewLeg = False
             Else
-                If CC = 0 Then
+                If Leg = 0 Then
                     Me.Left = Me.Left + Speed
                     ' The leg ends when the window is within 10 of the target, or when it reaches
                     ' the usable edge.
                     If Math.Abs(x2 - Me.Left) < 10 Then
-                        startXz = True
+                        NewLeg = True
                     End If
                     If Speed > 0 Then
                         If Me.Left > ScreenWidth - Me.Width - taskbarRight Then
-                            startXz = True
+                            NewLeg = True
                         End If
                     ElseIf Speed < 0 Then
                         If Me.Left < taskbarLeft Then
-                            startXz = True
+                            NewLeg = True
                         End If
                     End If
                 Else
                     Me.Top = Me.Top + Speed
 
                     If Math.Abs(y2 - Me.Top) < 10 Then
-                        startXz = True
+                        NewLeg = True
                     End If
                     If Speed > 0 Then
                         If Me.Top > ScreenHeight - Me.Height - taskbarBottom Then
-                            startXz = True
+                            NewLeg = True
                         End If
                     ElseIf Speed < 0 Then
                         If Me.Top < taskbarTop Then
-                            startXz = True
+                            NewLeg = True
                         End If
                     End If
                 End If
