@@ -24,7 +24,7 @@ Public Class Form1
     ''' Global opacity in percent from the one-key transparency menu. 0 means none is set, so each
     ''' window uses its own stored value.
     ''' </summary>
-    Private abcTMD As Integer = 0
+    Private oneKeyTMD As Integer = 0
     ''' <summary>
     ''' This is the count of live flying windows. Every loop over flyfrm runs 0 to Numpic - 1, so it
     ''' must never exceed flyfrm.Count.
@@ -64,11 +64,11 @@ Public Class Form1
     Function GetImageFileForm(ByVal ImageFilePath As String) As ImageForm
         Dim ShortData(5) As Byte
         If My.Computer.FileSystem.FileExists(ImageFilePath) Then
-            Dim Image As New FileStream(ImageFilePath, FileMode.Open, FileAccess.Read)
+            Dim stream As New FileStream(ImageFilePath, FileMode.Open, FileAccess.Read)
             ' A file shorter than six bytes leaves the unread bytes at 0, and the byte tests below
             ' still run on those zeros.
-            Image.Read(ShortData, 0, ShortData.Length)
-            Image.Close()
+            stream.Read(ShortData, 0, ShortData.Length)
+            stream.Close()
             If ShortData(0) = &H42 And ShortData(1) = &H4D Then
                 Return ImageForm.BMP
             End If
@@ -206,7 +206,7 @@ Public Class Form1
             NotifyIcon1.ContextMenuStrip = Nothing
         End If
         ' Only the check mark is restored here. The taskbar bounds are computed when LoadFly calls
-        ' TaskBarStripMenuItem for each window.
+        ' taskbarMenuItem_Click for each window.
         If BSAPI.ReadIntFromINI("Settings", "TaskBar", 0, "") = 1 Then
             taskbarMenuItem.Checked = True
         End If
@@ -226,7 +226,7 @@ Public Class Form1
         Dim Pic As List(Of System.Drawing.Image) = New List(Of System.Drawing.Image) '最后输出可用的图片
         Dim image As System.Drawing.Image
         Dim cnt As Integer
-        Dim Std As System.Text.StringBuilder = New System.Text.StringBuilder '窄图片
+        Dim OutOfRange As System.Text.StringBuilder = New System.Text.StringBuilder '窄图片
         Dim w, h As Integer
         Dim huanbi1, huanbi2 As Single
         Dim i As Integer
@@ -257,7 +257,7 @@ Public Class Form1
                 If Numpic >= PicNUM Then Exit For
             Else
                 If Not 等比例缩小ToolStripMenuItem.Checked Then
-                    Std.Append(Path.GetFileName(OkFile(i)) & "  分辨率：" & w.ToString & "X" & h.ToString & vbCrLf)
+                    OutOfRange.Append(Path.GetFileName(OkFile(i)) & "  分辨率：" & w.ToString & "X" & h.ToString & vbCrLf)
                 Else
                     If w > maxw OrElse h > maxh Then
                         ' The side with the larger ratio decides the scale, so both sides end
@@ -301,11 +301,11 @@ Public Class Form1
                 cache.Dispose()
             End If
         Next
-        If Std.Length > 0 Then
-            Std.AppendLine("以上图片像素大小已超出规定像素宽高范围！")
-            Std.AppendLine("图片像素范围  宽（" & minw.ToString & " — " & maxw.ToString & "）像素，高（" & minh.ToString & " — " & maxh & "）像素")
-            Std.AppendLine("在菜单中勾选 等比例缩小 可让软件自动处理过大的图片！")
-            MyMSGbox(Std.ToString, "提示")
+        If OutOfRange.Length > 0 Then
+            OutOfRange.AppendLine("以上图片像素大小已超出规定像素宽高范围！")
+            OutOfRange.AppendLine("图片像素范围  宽（" & minw.ToString & " — " & maxw.ToString & "）像素，高（" & minh.ToString & " — " & maxh & "）像素")
+            OutOfRange.AppendLine("在菜单中勾选 等比例缩小 可让软件自动处理过大的图片！")
+            MyMSGbox(OutOfRange.ToString, "提示")
         End If
         If SmallerErro.Length > 0 Then
             SmallerErro.AppendLine("以上图片等比例缩小后小于规定像素大小，请手动修改图片或换其他图片。")
@@ -449,29 +449,29 @@ Public Class Form1
         End Try
         If Zhiding = 1 Then flyfrm(N).TopMost = True Else flyfrm(N).TopMost = False '是否置顶。 
         ' A global opacity set from the tray menu overrides the per-slot value.
-        If abcTMD > 0 Then
-            flyfrm(N).Opacity = abcTMD / 100
+        If oneKeyTMD > 0 Then
+            flyfrm(N).Opacity = oneKeyTMD / 100
         Else
             flyfrm(N).Opacity = tmd '透明度
         End If
         ' Refreshes the taskbar bounds for every loaded window.
-        If taskbarMenuItem.Checked Then TaskBarStripMenuItem(Nothing, Nothing)
+        If taskbarMenuItem.Checked Then taskbarMenuItem_Click(Nothing, Nothing)
     End Sub
     ''' <summary>
     ''' The mapping from index to caption here must stay the same as in fxmenu and CheckedMenu.
     ''' </summary>
-    Private Function GuiJiCaption(Ccc As Integer) As String
-        If Ccc = 0 Then Return "向右"
-        If Ccc = 1 Then Return "向左"
-        If Ccc = 2 Then Return "左右"
-        If Ccc = 3 Then Return "向下"
-        If Ccc = 4 Then Return "向上"
-        If Ccc = 5 Then Return "上下"
-        If Ccc = 6 Then Return "混合"
-        If Ccc = 7 Then Return "顺时针"
-        If Ccc = 8 Then Return "逆时针"
-        If Ccc = 9 Then Return "反弹"
-        If Ccc = 10 Then Return "矩阵"
+    Private Function GuiJiCaption(track As Integer) As String
+        If track = 0 Then Return "向右"
+        If track = 1 Then Return "向左"
+        If track = 2 Then Return "左右"
+        If track = 3 Then Return "向下"
+        If track = 4 Then Return "向上"
+        If track = 5 Then Return "上下"
+        If track = 6 Then Return "混合"
+        If track = 7 Then Return "顺时针"
+        If track = 8 Then Return "逆时针"
+        If track = 9 Then Return "反弹"
+        If track = 10 Then Return "矩阵"
         Return "向右"
     End Function
     Private Delegate Sub _Shang(ByRef X As Integer) '定义委托
@@ -503,8 +503,8 @@ Public Class Form1
     ''' Slides MsgForm up 1 px per 10 ms until its bottom sits GD above the bottom of the screen.
     ''' </summary>
     Private Sub Xia(ByRef X As Integer)
-        Dim yyy = Screen.PrimaryScreen.Bounds.Height - GD - MsgForm.Height
-        While MsgForm.Top > yyy
+        Dim targetTop = Screen.PrimaryScreen.Bounds.Height - GD - MsgForm.Height
+        While MsgForm.Top > targetTop
             MsgForm.Top -= 1
             Threading.Thread.Sleep(10)
             Application.DoEvents()
@@ -526,8 +526,8 @@ Public Class Form1
         BeginInvoke(New _You(AddressOf You), 1)
     End Sub
     Private Sub You()
-        Dim xxx = Screen.PrimaryScreen.Bounds.Width - GD - MsgForm.Width
-        While MsgForm.Left > xxx
+        Dim targetLeft = Screen.PrimaryScreen.Bounds.Width - GD - MsgForm.Width
+        While MsgForm.Left > targetLeft
             MsgForm.Left -= 1
             Application.DoEvents()
             Threading.Thread.Sleep(10)
@@ -659,7 +659,7 @@ Public Class Form1
     ''' The order matters: stop the flight, play the shrink, close and dispose, remove from the
     ''' list, then renumber so PicNo and the list index match again.
     ''' </summary>
-    Private Sub 关闭ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles 关闭ToolStripMenuItem.Click '关闭
+    Private Sub 关闭ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 关闭ToolStripMenuItem.Click '关闭
         flyfrm(FrmIndex).FlyStart = False
         SuoXiao1(flyfrm(FrmIndex))
 
@@ -698,7 +698,7 @@ Public Class Form1
             flyfrm(i).PicNo = i
         Next
     End Sub
-    Private Sub ToolStripMenuItem2_Click_2(sender As Object, e As EventArgs) Handles 静止ToolStripMenuItem.Click '静止
+    Private Sub 静止ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 静止ToolStripMenuItem.Click '静止
 
         If 静止ToolStripMenuItem.Text = "静止" Then
             flyfrm(FrmIndex).FlyStart = False
@@ -710,14 +710,14 @@ Public Class Form1
         End If
     End Sub
     Private Sub ShuDu(sender As Object, e As EventArgs) Handles ToolStripMenuItem_1.Click, ToolStripMenuItem_2.Click, ToolStripMenuItem_3.Click '速度设置
-        Dim abc As Integer = CInt(sender.ToString)
+        Dim newSpeed As Integer = CInt(sender.ToString)
         If Not CType(sender, ToolStripMenuItem).Checked Then
-            flyfrm(FrmIndex).Speed = abc
-            If flyfrm(FrmIndex).GuiJi = 9 Then  '轨迹为矩阵时，速度
-                flyfrm(FrmIndex).SpdX = abc
-                flyfrm(FrmIndex).SpdY = abc
+            flyfrm(FrmIndex).Speed = newSpeed
+            If flyfrm(FrmIndex).GuiJi = 9 Then  '轨迹为反弹时，速度
+                flyfrm(FrmIndex).SpdX = newSpeed
+                flyfrm(FrmIndex).SpdY = newSpeed
             End If
-            BSAPI.WriteINI("Speed", "Pic" & FrmIndex, abc & "", "")
+            BSAPI.WriteINI("Speed", "Pic" & FrmIndex, newSpeed.ToString, "")
         End If
     End Sub
     Public Sub ShuDuChecked(ByRef No As Integer)
@@ -799,11 +799,11 @@ Public Class Form1
     ''' says, and the application then exits.
     ''' </summary>
     Public Sub isNormalRun()
-        Dim dd As Integer = 0
+        Dim emptied As Integer = 0
         For a As Integer = 0 To Numpic - 1
-            If flyfrm(a).Text = "" Then dd += 1
+            If flyfrm(a).Text = "" Then emptied += 1
         Next
-        If dd > 0 Then
+        If emptied > 0 Then
             MyMSGbox("请不要在任务管理器中结束任务，程序可能将发生不可预料的错误！" & vbCrLf & vbCrLf & "minifly进程将结束，请重新启动应用！", "警告")
             Application.Exit()
         End If
@@ -1064,9 +1064,9 @@ Public Class Form1
     ''' is unchanged. A 200 px wide form takes 20 steps.
     ''' </summary>
     Private Sub SuoXiao1(ByRef Frm As Form)
-        For znx As Integer = 1 To CInt(Frm.Width / 2) Step 5
+        For inset As Integer = 1 To CInt(Frm.Width / 2) Step 5
             Using gp As New System.Drawing.Drawing2D.GraphicsPath
-                gp.AddRectangle(New RectangleF(znx, znx, Frm.Width - 2 * znx, Frm.Height - 2 * znx))
+                gp.AddRectangle(New RectangleF(inset, inset, Frm.Width - 2 * inset, Frm.Height - 2 * inset))
                 Frm.Region = New Region(gp)
                 Threading.Thread.Sleep(1)
             End Using
@@ -1078,20 +1078,20 @@ Public Class Form1
     ''' width, so narrower windows finish first.
     ''' </summary>
     Private Sub TongShiSuoXiao()
-        Dim fnz As Integer
+        Dim inset As Integer
         Dim moved(Numpic - 1) As Boolean
         Dim arr(Numpic - 1) As Integer
         Dim DoMe, TempNum As Integer
         While DoMe < Numpic
-            fnz += 1
+            inset += 1
             For TempNum = 0 To Numpic - 1
                 If Not moved(TempNum) Then
                     Using gp As New System.Drawing.Drawing2D.GraphicsPath
-                        gp.AddRectangle(New RectangleF(fnz, fnz, flyfrm(TempNum).Width - 2 * fnz, flyfrm(TempNum).Height - 2 * fnz))
+                        gp.AddRectangle(New RectangleF(inset, inset, flyfrm(TempNum).Width - 2 * inset, flyfrm(TempNum).Height - 2 * inset))
                         flyfrm(TempNum).Region = New Region(gp)
                     End Using
                     Application.DoEvents()
-                    If fnz >= flyfrm(TempNum).Width / 2 Then
+                    If inset >= flyfrm(TempNum).Width / 2 Then
                         moved(TempNum) = True
                         arr(TempNum) = 1
                     End If
@@ -1277,13 +1277,13 @@ Public Class Form1
     ''' item that is already checked does nothing.
     ''' </summary>
     Private Sub TouMingDu(sender As Object, e As EventArgs) Handles ToolStripMenuItem_10.Click, 不透明ToolStripMenuItem.Click, ToolStripMenuItem_20.Click, ToolStripMenuItem_30.Click, ToolStripMenuItem_40.Click, ToolStripMenuItem_50.Click, ToolStripMenuItem_60.Click, ToolStripMenuItem_70.Click, ToolStripMenuItem_80.Click '不透明度
-        Dim ccc As String = sender.ToString
+        Dim caption As String = sender.ToString
         If Not CType(sender, ToolStripMenuItem).Checked Then
-            If ccc = "不透明" Then
+            If caption = "不透明" Then
                 flyfrm(FrmIndex).Opacity = 1
                 BSAPI.WriteINI("Transparency", "Pic" & FrmIndex, "1", "") '透明度 
             Else
-                Dim left2 As Integer = CInt(Strings.Left(ccc, 2))
+                Dim left2 As Integer = CInt(Strings.Left(caption, 2))
                 flyfrm(FrmIndex).Opacity = left2 / 100
                 BSAPI.WriteINI("Transparency", "Pic" & FrmIndex, left2.ToString, "") '透明度 
             End If
@@ -1320,11 +1320,11 @@ Public Class Form1
                 不透明ToolStripMenuItem.Checked = True
         End Select
     End Sub
-    Private Sub 位置ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 总是置顶ToolStripMenuItem.Click
+    Private Sub 总是置顶ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 总是置顶ToolStripMenuItem.Click
         If 总是置顶ToolStripMenuItem.Checked Then flyfrm(FrmIndex).TopMost = True Else flyfrm(FrmIndex).TopMost = False
         BSAPI.WriteINI("Stick", "Pic" & FrmIndex, IIf(flyfrm(FrmIndex).TopMost, "1", "0"), "") '是否置顶 
     End Sub
-    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles 一键随机轨迹ToolStripMenuItem.Click
+    Private Sub 一键随机轨迹ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 一键随机轨迹ToolStripMenuItem.Click
 
         If Numpic = 0 Then Exit Sub
         isNormalRun()
@@ -1344,12 +1344,12 @@ Public Class Form1
     ''' 140 x 105. The scale always applies to Label1's original size, so repeated picks do not
     ''' compound.
     ''' </summary>
-    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles SuoXiaoMenu1.Click, SuoXiaoMenu2.Click, SuoXiaoMenu3.Click, SuoXiaoMenu4.Click, SuoXiaoMenu5.Click, SuoXiaoMenu6.Click, 原始大小ToolStripMenuItem.Click
-        Dim ccc As String = sender.ToString
+    Private Sub SuoXiaoMenu_Click(sender As Object, e As EventArgs) Handles SuoXiaoMenu1.Click, SuoXiaoMenu2.Click, SuoXiaoMenu3.Click, SuoXiaoMenu4.Click, SuoXiaoMenu5.Click, SuoXiaoMenu6.Click, 原始大小ToolStripMenuItem.Click
+        Dim caption As String = sender.ToString
         Dim scale As Single
-        If Not ccc = "原始大小" Then
-            Dim qqq = CDbl(ccc.Substring(0, 2))
-            scale = 1 - CSng(qqq / 100)
+        If Not caption = "原始大小" Then
+            Dim percent = CDbl(caption.Substring(0, 2))
+            scale = 1 - CSng(percent / 100)
         Else
             scale = 0
         End If
@@ -1400,18 +1400,18 @@ Public Class Form1
     Private Sub MouseGuo()
         If Me.鼠标穿透ToolStripMenuItem.Checked Then
             ChuangTou = True
-            For fnz As Integer = 0 To Numpic - 1
-                SetWindowLong(CInt(flyfrm(fnz).Handle), GWL_EXSTYLE, GetWindowLong(CInt(flyfrm(fnz).Handle), GWL_EXSTYLE) Or WS_EX_LAYERED Or WS_EX_TRANSPARENT)
+            For n As Integer = 0 To Numpic - 1
+                SetWindowLong(CInt(flyfrm(n).Handle), GWL_EXSTYLE, GetWindowLong(CInt(flyfrm(n).Handle), GWL_EXSTYLE) Or WS_EX_LAYERED Or WS_EX_TRANSPARENT)
             Next
         Else
             ChuangTou = False
-            For fnz As Integer = 0 To Numpic - 1
-                SetWindowLong(CInt(flyfrm(fnz).Handle), GWL_EXSTYLE, WS_EX_LAYERED)
+            For n As Integer = 0 To Numpic - 1
+                SetWindowLong(CInt(flyfrm(n).Handle), GWL_EXSTYLE, WS_EX_LAYERED)
             Next
         End If
     End Sub
 
-    Private Sub 一键鼠标穿透ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 鼠标穿透ToolStripMenuItem.Click
+    Private Sub 鼠标穿透ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 鼠标穿透ToolStripMenuItem.Click
         If Numpic = 0 Then Return
         isNormalRun()
         MouseGuo()
@@ -1422,7 +1422,7 @@ Public Class Form1
             Return
         End If
         isNormalRun()
-        Dim ccc As String = sender.ToString
+        Dim caption As String = sender.ToString
         Dim Tb As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         If Tb.Checked Then Exit Sub
         For Each mnuItem As ToolStripMenuItem In 一键透明度ToolStripMenuItem4.DropDownItems
@@ -1431,17 +1431,17 @@ Public Class Form1
         ' 不透明 is never left checked; the other steps are.
         If Not Tb.Text.Equals("不透明") Then Tb.Checked = True
         Dim i As Integer
-        If ccc = "不透明" Then
+        If caption = "不透明" Then
             For i = 0 To Numpic - 1
                 flyfrm(i).Opacity = 1 '不透明度
             Next
             BSAPI.WriteINI("Transparency", "Pic" & FrmIndex, "1", "") '透明度 
             ' Zero hands opacity back to each slot's own value for windows loaded later.
-            abcTMD = 0
+            oneKeyTMD = 0
         Else
-            Dim left2 As Integer = CInt(Strings.Left(ccc, 2))
+            Dim left2 As Integer = CInt(Strings.Left(caption, 2))
             ' Kept so that LoadFly gives windows loaded later the same opacity.
-            abcTMD = left2
+            oneKeyTMD = left2
             For i = 0 To Numpic - 1
                 flyfrm(i).Opacity = left2 / 100
             Next
@@ -1450,7 +1450,7 @@ Public Class Form1
         If Me.鼠标穿透ToolStripMenuItem.Checked Then MouseGuo()
     End Sub
 
-    Private Sub ToolStripMenuItem5_Click_2(sender As Object, e As EventArgs) Handles 复制ToolStripMenuItem.Click
+    Private Sub 复制ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 复制ToolStripMenuItem.Click
         If Numpic < PicNUM Then
             CopyFrm()
         Else
@@ -1462,14 +1462,14 @@ Public Class Form1
         aboutFrm.Show()
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles FTMenuItem.Click
+    Private Sub FTMenuItem_Click(sender As Object, e As EventArgs) Handles FTMenuItem.Click
         FTBS = FTMenuItem.Checked
         BSAPI.WriteINI("Settings", "FTSpeed", IIf(FTBS, "1", "0"), "")
     End Sub
     ''' <summary>
     ''' LoadFly also calls this with Nothing for both arguments, so it must not use sender or e.
     ''' </summary>
-    Private Sub TaskBarStripMenuItem(sender As Object, e As EventArgs) Handles taskbarMenuItem.Click
+    Private Sub taskbarMenuItem_Click(sender As Object, e As EventArgs) Handles taskbarMenuItem.Click
         If taskbarMenuItem.Checked Then
             BSAPI.GetTaskbarHeight()
         Else
