@@ -123,9 +123,9 @@ Module Module1
     ''' </summary>
     Public Sub JiuJingOutScreen(ByRef Frm As Form)
 
-        Dim position As String = ""
+        Dim positionY As Integer
         Dim positionX As Integer
-        Dim step_Renamed As Integer = 10
+        Dim stepSize As Integer = 10
         Dim leftX As Integer = Frm.Left
         Dim topY As Integer = Frm.Top
         ' Gap between the form's right edge and the primary screen's right edge; edges are always
@@ -134,36 +134,36 @@ Module Module1
         Dim tempHeight As Integer = Screen.PrimaryScreen.Bounds.Height - Frm.Top - Frm.Height
 
 
-        Dim minX_Renamed As Integer
-        Dim minY_Renamed As Integer
+        Dim minX As Integer
+        Dim minY As Integer
         '可以使用二分法查找，在这里简单的直接比较
         If leftX <= tempWidth Then
-            minX_Renamed = leftX
+            minX = leftX
             '计算从左边还是右边退出
             positionX = 1
         Else
-            minX_Renamed = tempWidth
+            minX = tempWidth
             positionX = 2
         End If
 
         If topY <= tempHeight Then
-            minY_Renamed = topY
+            minY = topY
             '计算从上边还是下边退出
-            position = 3
+            positionY = 3
         Else
-            minY_Renamed = tempHeight
-            position = 4
+            minY = tempHeight
+            positionY = 4
         End If
 
         ' On a tie the form leaves horizontally; the tests above also prefer left and top on a
         ' tie.
-        If minX_Renamed <= minY_Renamed Then
+        If minX <= minY Then
             Select Case positionX
                 Case 1
 
                     'Left
                     While Frm.Left > -Frm.Width
-                        Frm.Left = Frm.Left - step_Renamed
+                        Frm.Left = Frm.Left - stepSize
                         Threading.Thread.Sleep(1)
                         Application.DoEvents()
                     End While
@@ -171,18 +171,18 @@ Module Module1
 
                     'Right
                     While Frm.Left < Screen.PrimaryScreen.Bounds.Width
-                        Frm.Left = Frm.Left + step_Renamed
+                        Frm.Left = Frm.Left + stepSize
                         Threading.Thread.Sleep(1)
                         Application.DoEvents()
                     End While
             End Select
         Else
-            Select Case position
+            Select Case positionY
                 Case 3
 
                     'Up
                     While Frm.Top > -Frm.Height
-                        Frm.Top = Frm.Top - step_Renamed
+                        Frm.Top = Frm.Top - stepSize
                         Threading.Thread.Sleep(1)
                         Application.DoEvents()
                     End While
@@ -190,7 +190,7 @@ Module Module1
 
                     'Down
                     While Frm.Top < Screen.PrimaryScreen.Bounds.Height
-                        Frm.Top = Frm.Top + step_Renamed
+                        Frm.Top = Frm.Top + stepSize
                         Threading.Thread.Sleep(1)
                         Application.DoEvents()
                     End While

@@ -2,7 +2,7 @@
 ''' Borderless, top-most notice that fades out and disposes itself once dismissed.
 ''' </summary>
 Public Class MsgForm
-    Dim N As Single = 1.0F
+    Dim fadeOpacity As Single = 1.0F
     Dim pen2 As New Pen(Color.FromArgb(230, 230, 230), 1.0F)
 
     Private Sub MsgForm_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
@@ -16,11 +16,11 @@ Public Class MsgForm
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' With the 20 ms interval set in CloseFrm, the fade takes roughly 25 ticks, about half a
         ' second.
-        N = N - 0.04
-        Me.Opacity = N
+        fadeOpacity = fadeOpacity - 0.04
+        Me.Opacity = fadeOpacity
 
         ' The timer stops before Close and Dispose, so no further tick reaches a disposed form.
-        If N <= 0.0F Then
+        If fadeOpacity <= 0.0F Then
             Timer1.Enabled = False
             Me.Close()
             Me.Dispose()
@@ -102,7 +102,8 @@ Public Class MsgForm
         CloseFrm()
     End Sub
     ''' <summary>
-    ''' Only starts the fade. A repeated call leaves N as it is, so the fade just carries on.
+    ''' Only starts the fade. A repeated call leaves fadeOpacity as it is, so the fade just carries
+    ''' on.
     ''' </summary>
     Private Sub CloseFrm()
         CloseBtn.Enabled = False

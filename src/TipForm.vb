@@ -5,7 +5,7 @@ Imports System.Drawing.Drawing2D
 ''' </summary>
 Public Class TipForm
     Private pen2 As New Pen(Color.FromArgb(220, 220, 220), 1)
-    Private T2 As Thread
+    Private drawThread As Thread
     Private isOK As Boolean
     Private mwidth As Integer
     Private mheight As Integer
@@ -20,11 +20,11 @@ Public Class TipForm
         isOK = True
         Me.Show()
         Application.DoEvents()
-        T2 = New Thread(AddressOf Thd)
-        T2.Priority = ThreadPriority.Normal
+        drawThread = New Thread(AddressOf Thd)
+        drawThread.Priority = ThreadPriority.Normal
         ' Background, so it never keeps the process alive.
-        T2.IsBackground = True
-        T2.Start()
+        drawThread.IsBackground = True
+        drawThread.Start()
     End Sub
     Private Sub tipFrm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' The -1 keeps the right and bottom lines inside the form.
@@ -48,7 +48,7 @@ Public Class TipForm
             ' Tray icon gets its menu back.
             Form1.NotifyIcon1.ContextMenuStrip = Form1.ContextMenuStrip1
             ' Stop the drawing thread before Label2 is disposed.
-            T2.Abort()
+            drawThread.Abort()
             Me.Close()
             Me.Dispose()
         End If
@@ -93,7 +93,7 @@ Public Class TipForm
             Dim hh = .Height
             Dim i As Integer
             Dim timeInterval As Integer = 4
-            Dim II As Integer = 66
+            Dim segment As Integer = 66
             Dim k As Integer
             Do
                 If c = 0 Then
@@ -104,58 +104,58 @@ Public Class TipForm
                     mypen = New System.Drawing.Pen(Color.Blue, 5)
                 End If
                 ' Grows the segment from the top-left corner to full length.
-                For i = k To II
+                For i = k To segment
                     mygraphctx.DrawLine(mypen, 0, 0, i, 0)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
-                For i = 0 To ww - II
-                    mygraphctx.DrawLine(mypen, i, 0, i + II, 0)
+                For i = 0 To ww - segment
+                    mygraphctx.DrawLine(mypen, i, 0, i + segment, 0)
                     mygraphctx.DrawLine(whitepen, i, 0, i + 1, 0)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
                 k = 0
                 ' At each corner the tail finishes one side while k starts the head down the next.
-                For i = ww - II To ww
-                    mygraphctx.DrawLine(mypen, i, 0, i + II, 0)
+                For i = ww - segment To ww
+                    mygraphctx.DrawLine(mypen, i, 0, i + segment, 0)
                     mygraphctx.DrawLine(whitepen, i, 0, i + 1, 0)
                     k += 1
                     mygraphctx.DrawLine(mypen, ww - 1, k, ww - 1, k + 1)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
-                For i = 1 To hh - II
-                    mygraphctx.DrawLine(mypen, ww - 1, i, ww - 1, i + II)
+                For i = 1 To hh - segment
+                    mygraphctx.DrawLine(mypen, ww - 1, i, ww - 1, i + segment)
                     mygraphctx.DrawLine(whitepen, ww - 1, i, ww - 1, i + 1)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
                 k = 0
-                For i = hh - II To hh
-                    mygraphctx.DrawLine(mypen, ww - 1, i, ww - 1, i + II)
+                For i = hh - segment To hh
+                    mygraphctx.DrawLine(mypen, ww - 1, i, ww - 1, i + segment)
                     mygraphctx.DrawLine(whitepen, ww - 1, i, ww - 1, i + 1)
                     k += 1
                     mygraphctx.DrawLine(mypen, ww - k, hh - 1, ww - k - 1, hh - 1)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
-                For i = 1 To ww - II
-                    mygraphctx.DrawLine(mypen, ww - i, hh - 1, ww - i - II, hh - 1)
+                For i = 1 To ww - segment
+                    mygraphctx.DrawLine(mypen, ww - i, hh - 1, ww - i - segment, hh - 1)
                     mygraphctx.DrawLine(whitepen, ww - i, hh - 1, ww - i - 1, hh - 1)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
                 k = 0
-                For i = ww - II To ww
-                    mygraphctx.DrawLine(mypen, ww - i, hh - 1, ww - i - II, hh - 1)
+                For i = ww - segment To ww
+                    mygraphctx.DrawLine(mypen, ww - i, hh - 1, ww - i - segment, hh - 1)
                     mygraphctx.DrawLine(whitepen, ww - i, hh - 1, ww - i - 1, hh - 1)
                     k += 1
                     mygraphctx.DrawLine(mypen, 0, hh - k, 0, hh - k - 1)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
-                For i = 1 To hh - II
-                    mygraphctx.DrawLine(mypen, 0, hh - i, 0, hh - i - II)
+                For i = 1 To hh - segment
+                    mygraphctx.DrawLine(mypen, 0, hh - i, 0, hh - i - segment)
                     mygraphctx.DrawLine(whitepen, 0, hh - i, 0, hh - i - 1)
                     System.Threading.Thread.Sleep(timeInterval)
                 Next
                 k = 0
-                For i = hh - II To hh
-                    mygraphctx.DrawLine(mypen, 0, hh - i, 0, hh - i - II)
+                For i = hh - segment To hh
+                    mygraphctx.DrawLine(mypen, 0, hh - i, 0, hh - i - segment)
                     mygraphctx.DrawLine(whitepen, 0, hh - i, 0, hh - i - 1)
                     k += 1
                     mygraphctx.DrawLine(mypen, k, 0, k + 1, 0)
