@@ -1,9 +1,6 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Provides rendering logic for items in a <see cref="ToolStrip"/>, <see cref="MenuStrip"/>, <see cref="ToolStripDropDown"/>, and <see cref="StatusStrip"/>
-''' </summary>
-''' <summary>
 ''' Every painting routine comes from ToolStripProfessionalRenderer; only the colour table differs.
 ''' Any strip type the base renderer draws takes on the scheme when an instance is assigned to its
 ''' Renderer property. This class keeps no state, so switching back means assigning a different

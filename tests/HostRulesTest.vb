@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rules of the host form (Form1) that the jobs rest on: reading pictures, slot settings and the
+''' The rules of the host form (Form1) that the menus rest on: reading pictures, slot settings and the
 ''' one-key items' guards.
 ''' </summary>
 Public Class HostRulesTest

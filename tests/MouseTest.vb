@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 21 and 22: the mouse on the flying windows and on the message box; the tip's button.
+''' The mouse on the flying windows and on the message box; the tip's button.
 ''' </summary>
 Public Class MouseTest
     Inherits ProgramTest

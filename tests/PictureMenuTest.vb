@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 14 to 20: the picture menu, opened by a right click on a flying window.
+''' The picture menu, opened by a right click on a flying window.
 ''' </summary>
 Public Class PictureMenuTest
     Inherits ProgramTest

@@ -1,5 +1,6 @@
 ''' <summary>
-''' Job 1, on the real program as a user starts it (minifly.exe under Mono), clicked with xdotool.
+''' The start and its tip, on the real program as a user starts it (minifly.exe under Mono), clicked
+''' with xdotool.
 ''' </summary>
 Public Class StartTest
     Private Shared Function Xdotool(ByVal args As String) As String

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2 to 13: the tray menu's items, clicked on the host form.
+''' The tray menu's items, clicked on the host form.
 ''' </summary>
 Public Class TrayMenuTest
     Inherits ProgramTest
